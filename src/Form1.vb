@@ -146,7 +146,7 @@ Public Class Form1
         Dim strModuleName As String
         Dim strModuleExe As String = ""
         ThisFile = ThisFile.Trim
-        Dim http_path As String = "http://updates.example/actS9/"
+        Dim http_path As String = Configuration.ConfigurationManager.AppSettings("http_path")
         If blnBeta Then
             http_path = http_path & "beta/"
         End If
