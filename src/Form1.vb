@@ -23,12 +23,7 @@ Public Class Form1
 
     Private Function IsRunning(ModuleName As String) As Boolean
         ' funcion que verifica que el programa no esté en memoria
-        For Each locprocess As Process In Process.GetProcesses
-            If locprocess.ProcessName.ToLower = ModuleName.ToLower Then
-                Return True
-            End If
-        Next
-        Return False
+        Return Process.GetProcessesByName(ModuleName).Length > 0
     End Function
 
     Private Sub UnzipIt(ZipFileName As String, TargetDir As String)
