@@ -56,11 +56,11 @@ Public Class FormularioTests
     Public Sub Actualizar_InstalaLosMarcadosYBuscaOtraVez()
         Programa("analisis", New DateTime(2020, 1, 1))
         Clic("btnFetch")
-        Ver(Of Label)("lblAdquisiciones").GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ver(Of Label)("lblAdquisiciones"), {EventArgs.Empty})
+        Dim etiqueta = Ver(Of Label)("lblAdquisiciones")
+        etiqueta.GetType().GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(etiqueta, {EventArgs.Empty})
         Assert.False(Ver(Of CheckBox)("chkAdquisiciones").Checked)
         ' other processes start and end meanwhile, as on any machine
         Using otros = Process.Start("bash", "-c 'for i in $(seq 3000); do /bin/true; done'")
-
             Dim mensajes = Clic("BtnUpdate")
             otros.Kill()
             Assert.Equal("Se actualizaron los siguientes módulos:" & vbCrLf & "administracion" & vbCrLf & "análisis" & vbCrLf & "consulta" & vbCrLf & "conversion" & vbCrLf, mensajes.Single())
@@ -69,7 +69,7 @@ Public Class FormularioTests
         Assert.False(File.Exists(Aqui & "adquisiciones.exe"))
         Assert.Equal("Análisis [Su versión está actualizada]", Ver(Of Label)("lblAnalisis").Text)
         Assert.Equal("Consulta [Su versión está actualizada]", Ver(Of Label)("lblConsulta").Text)
-        Assert.Contains("[Adquisiciones: nuevos reportes de pedidos]", Ver(Of Label)("lblAdquisiciones").Text)
+        Assert.Contains("[Adquisiciones: nuevos reportes de pedidos]", etiqueta.Text)
     End Sub
 
     <Fact>
