@@ -40,6 +40,7 @@ Public Class Form1
             MsgBox("No se pudo extraer el archivo de actualización." & vbCrLf & _
                     "Verifique que el archivo Ionic.zip.dll se encuentre" & vbCrLf & _
                     "en el directorio SIABUC9", MsgBoxStyle.Critical, "Actualizaciones SIABUC9")
+            Throw
         End Try
     End Sub
 
@@ -277,7 +278,15 @@ Public Class Form1
                         IO.File.Move(strModuleExe, AppDomain.CurrentDomain.BaseDirectory & "\old_versions\" & strModuleExe)
                     End If
                     ' descomprime el archivo
-                    UnzipIt(strTempUpdatesPath & "\" & ThisFile, AppDomain.CurrentDomain.BaseDirectory)
+                    Try
+                        UnzipIt(strTempUpdatesPath & "\" & ThisFile, AppDomain.CurrentDomain.BaseDirectory)
+                    Catch
+                        ' si no se pudo descomprimir regresa la versión anterior
+                        If IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "\old_versions\" & strModuleExe) Then
+                            IO.File.Move(AppDomain.CurrentDomain.BaseDirectory & "\old_versions\" & strModuleExe, strModuleExe)
+                        End If
+                        Throw
+                    End Try
                     ' verifica que no sea una instalacion automatica
                     If intSource = 6 And Not Silent Then
                         ' ejecuta el modulo actualizado
