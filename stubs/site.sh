@@ -1,10 +1,11 @@
 #!/usr/bin/env bash
 # Stand-in for the update site: builds the stand-in module program (modulo/), lays out actS9/
 # with one archive for each line of its index files, and serves it on 127.0.0.1.
-# Usage: stubs/site.sh [PORT]   (8917 when none is given)
+# Usage: stubs/site.sh [PORT [FOLDER]]   (8917, and a new temporary folder, when none is given)
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
-www=$(mktemp -d)
+www=${2:-$(mktemp -d)}
+mkdir -p "$www"
 dotnet build "$here/modulo" -o "$www/bin" -nologo -v q >&2
 cp -r "$here/actS9" "$www/"
 for dir in "$www/actS9" "$www/actS9/beta"; do

@@ -73,6 +73,23 @@ Public Class FormularioTests
     End Sub
 
     <Fact>
+    Public Sub Actualizar_ArchivoCorrupto_ConservaLaVersionAnteriorYNoLaCuenta()
+        Programa("analisis", New DateTime(2020, 1, 1))
+        Clic("btnFetch")
+        Dim archivo = Sitio.Web & "/actS9/analisis_20250301.zip"
+        Dim bueno = File.ReadAllBytes(archivo)
+        File.WriteAllText(archivo, "no es un zip")
+        Try
+            Dim mensajes = Clic("BtnUpdate")
+            Assert.StartsWith("No se pudo extraer", mensajes(0))
+            Assert.DoesNotContain("análisis", mensajes(1))
+        Finally
+            File.WriteAllBytes(archivo, bueno)
+        End Try
+        Assert.Equal("versión anterior", File.ReadAllText(Aqui & "analisis.exe"))
+    End Sub
+
+    <Fact>
     Public Sub Beta_LimpiaLasEtiquetasYBuscaEnBeta()
         Clic("btnFetch")
         Ver(Of CheckBox)("chkBeta").Checked = True

@@ -10,11 +10,12 @@ Public Class Sitio
     Public Shared ReadOnly Raiz As String = Path.GetFullPath(Path.Combine(Aqui, "../../../.."))
     Public Shared ReadOnly Temporal As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/Siabuc9/actS9"
     Private Shared ReadOnly Carpetas As String = Path.Combine(Path.GetTempPath(), "s9updater.Tests")
+    Public Shared ReadOnly Web As String = Path.Combine(Carpetas, "sitio")
     Private ReadOnly Servidor As Process
 
     Public Sub New()
         If Directory.Exists(Carpetas) Then Directory.Delete(Carpetas, True)
-        Servidor = Process.Start("bash", Raiz & "/stubs/site.sh 8917")
+        Servidor = Process.Start("bash", Raiz & "/stubs/site.sh 8917 " & Web)
         For intento = 1 To 240
             Try
                 Using cliente As New Net.WebClient
