@@ -216,7 +216,7 @@ Public Class Form1
             Return 0
         End Try
 
-        intSource = 7
+        intSource = MsgBoxResult.No
         strModuleName = ""
         Try
             If ThisFile <> "actS9.tmp" Then
@@ -250,21 +250,21 @@ Public Class Form1
                         For Each thisProcess In Prs
                             thisProcess.Kill()
                         Next thisProcess
-                        intSource = 6
+                        intSource = MsgBoxResult.Yes
                         strLogAction &= vbCrLf & DateTime.Now.ToString & " - Verificando que el módulo no esté en ejecución - OK"
                     End If
                 Else
                     ' si no se está instalando en forma automática
-                    intSource = 4
-                    While IsRunning(Mid(ThisFile, 1, ThisFile.IndexOf("_"))) And intSource <> 2
+                    intSource = MsgBoxResult.Retry
+                    While IsRunning(Mid(ThisFile, 1, ThisFile.IndexOf("_"))) And intSource <> MsgBoxResult.Cancel
                         intSource = MsgBox("El módulo de " & strModuleName & " se está ejecutando en el equipo." & vbCrLf & _
-                              "Cierre el módulo de " & strModuleName & " para terminar la actualización.", MsgBoxStyle.OkCancel Or _
-                              MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, "Actualizaciones automáticas")
+                              "Cierre el módulo de " & strModuleName & " para terminar la actualización.", MsgBoxStyle.RetryCancel Or _
+                              MsgBoxStyle.Critical, "Actualizaciones automáticas")
                     End While
                 End If
 
                 ' verifica que el usuario no le haya dado cancelar                
-                If intSource <> 2 Then
+                If intSource <> MsgBoxResult.Cancel Then
                     ' verifica que el directoría exista
                     If Not IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\old_versions") Then
                         IO.Directory.CreateDirectory(AppDomain.CurrentDomain.BaseDirectory & "\old_versions")
@@ -288,7 +288,7 @@ Public Class Form1
                         Throw
                     End Try
                     ' verifica que no sea una instalacion automatica
-                    If intSource = 6 And Not Silent Then
+                    If intSource = MsgBoxResult.Yes And Not Silent Then
                         ' ejecuta el modulo actualizado
                         Shell(AppDomain.CurrentDomain.BaseDirectory & "\" & strModuleExe, AppWinStyle.NormalFocus)
                     End If
