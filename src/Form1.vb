@@ -138,7 +138,7 @@ Public Class Form1
     Private Function GetHTTPFile(ThisFile As String, Optional Silent As Boolean = False) As Double
         ' funcion que nos sirve para bajar archivos
         Dim lngSize As Double
-        Dim intSource As Integer
+        Dim intAnswer As Integer
         Dim strModuleName As String
         Dim strModuleExe As String = ""
         ThisFile = ThisFile.Trim
@@ -216,7 +216,7 @@ Public Class Form1
             Return 0
         End Try
 
-        intSource = MsgBoxResult.No
+        intAnswer = MsgBoxResult.No
         strModuleName = ""
         Try
             If ThisFile <> "actS9.tmp" Then
@@ -250,21 +250,21 @@ Public Class Form1
                         For Each thisProcess In Prs
                             thisProcess.Kill()
                         Next thisProcess
-                        intSource = MsgBoxResult.Yes
+                        intAnswer = MsgBoxResult.Yes
                         strLogAction &= vbCrLf & DateTime.Now.ToString & " - Verificando que el módulo no esté en ejecución - OK"
                     End If
                 Else
                     ' si no se está instalando en forma automática
-                    intSource = MsgBoxResult.Retry
-                    While IsRunning(Mid(ThisFile, 1, ThisFile.IndexOf("_"))) And intSource <> MsgBoxResult.Cancel
-                        intSource = MsgBox("El módulo de " & strModuleName & " se está ejecutando en el equipo." & vbCrLf & _
+                    intAnswer = MsgBoxResult.Retry
+                    While IsRunning(Mid(ThisFile, 1, ThisFile.IndexOf("_"))) And intAnswer <> MsgBoxResult.Cancel
+                        intAnswer = MsgBox("El módulo de " & strModuleName & " se está ejecutando en el equipo." & vbCrLf & _
                               "Cierre el módulo de " & strModuleName & " para terminar la actualización.", MsgBoxStyle.RetryCancel Or _
                               MsgBoxStyle.Critical, "Actualizaciones automáticas")
                     End While
                 End If
 
                 ' verifica que el usuario no le haya dado cancelar                
-                If intSource <> MsgBoxResult.Cancel Then
+                If intAnswer <> MsgBoxResult.Cancel Then
                     ' verifica que el directoría exista
                     If Not IO.Directory.Exists(AppDomain.CurrentDomain.BaseDirectory & "\old_versions") Then
                         IO.Directory.CreateDirectory(AppDomain.CurrentDomain.BaseDirectory & "\old_versions")
@@ -288,7 +288,7 @@ Public Class Form1
                         Throw
                     End Try
                     ' verifica que no sea una instalacion automatica
-                    If intSource = MsgBoxResult.Yes And Not Silent Then
+                    If intAnswer = MsgBoxResult.Yes And Not Silent Then
                         ' ejecuta el modulo actualizado
                         Shell(AppDomain.CurrentDomain.BaseDirectory & "\" & strModuleExe, AppWinStyle.NormalFocus)
                     End If
