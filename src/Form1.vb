@@ -533,9 +533,9 @@ Public Class Form1
     Private Sub btnFetch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFetch.Click
         Dim blnhasupdates As Boolean
         Dim strInfo As String
-        Dim Dir1 As IO.FileInfo
+        Dim fiModule As IO.FileInfo
         Dim lngLoop As Integer
-        Dim dtLastWriteTime As String
+        Dim strModuleVersion As String
 
 
         Me.Cursor = Cursors.WaitCursor
@@ -556,22 +556,22 @@ Public Class Form1
                     strInfo = ""
                     ' guarda si en el equipo no hay modulos
                     blnhasupdates = True
-                    Dir1 = My.Computer.FileSystem.GetFileInfo(module_names(lngLoop) & ".exe")
-                    dtLastWriteTime = GetModuleVersion(module_names(lngLoop), strInfo)
+                    fiModule = My.Computer.FileSystem.GetFileInfo(module_names(lngLoop) & ".exe")
+                    strModuleVersion = GetModuleVersion(module_names(lngLoop), strInfo)
                     GetUpdates(module_names(lngLoop), False, strInfo)
 
                     If strInfo <> "" Then
                         If strCurrentVersion = "" Then
-                            If Dir1.Exists Then
+                            If fiModule.Exists Then
                                 ' si el módulo ya existe en el sistema habrá verificación 
                                 ' de fechas.
-                                If Format(Dir1.LastWriteTime, "yyyyMMdd") < dtLastWriteTime Then
+                                If Format(fiModule.LastWriteTime, "yyyyMMdd") < strModuleVersion Then
                                     blnhasupdates = True
                                 Else
                                     blnhasupdates = False
                                 End If
                             End If
-                        ElseIf strCurrentVersion < dtLastWriteTime Then
+                        ElseIf strCurrentVersion < strModuleVersion Then
                             ' si existe la variable de actualizar la version
                             ' se hace la comparacion pues habrá verificación 
                             ' de las versiones
